@@ -4,9 +4,11 @@ Imports System.Threading
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Runs the program as Sub Main does, on a thread of its own, and takes the steps one after
+''' Runs the program through its Sub Main, on a thread of its own, and takes the steps one after
 ''' another from a timer while the program's screens (modal ones too) are open. A step returns
-''' True when it is done; it is called again on the next tick until it is.
+''' True when it is done; it is called again on the next tick until it is. A step whose action
+''' opens a modal screen counts as done once the timer ticks inside that screen, so the next
+''' steps work on it.
 ''' </summary>
 Public Module ProgramDriver
 
@@ -53,27 +55,47 @@ Public Module ProgramDriver
     Public Sub RunProgram(ByVal ParamArray steps() As Func(Of Boolean))
         Dim failure As Exception = Nothing
         Dim intStep As Integer = 0
+        Dim intRunning As Integer = -1
         Dim t As New Thread(
             Sub()
                 Try
                     ResetProgram()
+                    ' Steps run from the message loop, not inside the timer's tick, so the timer
+                    ' goes on ticking while a step's modal screen is open.
+                    Dim ctlPost As New Control
+                    ctlPost.CreateControl()
+                    Dim blnPosted As Boolean = False
                     Dim tmr As New System.Windows.Forms.Timer With {.Interval = 100}
                     Dim dtmLimit As Date = Now.AddSeconds(60)
+                    Dim runStep As Action =
+                        Sub()
+                            blnPosted = False
+                            Dim k As Integer = intStep
+                            Dim intOuter As Integer = intRunning
+                            intRunning = k
+                            Try
+                                If steps(k)() AndAlso intStep = k Then intStep = k + 1
+                            Catch ex As Exception
+                                tmr.Stop()
+                                failure = ex
+                                CloseAll()
+                            Finally
+                                intRunning = intOuter
+                            End Try
+                        End Sub
                     AddHandler tmr.Tick,
                         Sub()
                             If Now > dtmLimit Then
                                 tmr.Stop()
                                 failure = New TimeoutException("step " & intStep & " was not done in time")
                                 CloseAll()
-                            ElseIf intStep < steps.Length Then
-                                Try
-                                    If steps(intStep)() Then intStep += 1
-                                Catch ex As Exception
-                                    tmr.Stop()
-                                    failure = ex
-                                    CloseAll()
-                                End Try
+                                Return
                             End If
+                            If blnPosted Then Return
+                            If intRunning = intStep Then intStep += 1
+                            If intStep >= steps.Length Then Return
+                            blnPosted = True
+                            ctlPost.BeginInvoke(runStep)
                         End Sub
                     tmr.Start()
                     Main()
