@@ -678,7 +678,7 @@ Public Class RptMT5141_Out
 
                         End If
 
-                        If .gudt項目Data(intI).mintFlag = 10 Or .gudt項目Data(intI).mintFlag = 10 Then
+                        If .gudt項目Data(intI).mintFlag = 10 Or .gudt項目Data(intI).mintFlag = 11 Then
                             intJ = intJ + 1
                             Row = dtbTitle.NewRow()
                             '2024/01/22 仕様変更対応 print_rangeの出力順設定およびprint_range_headerの取得ここから
