@@ -15,16 +15,21 @@ Namespace cntHaedPanel
         Public Sub New()
             BackColor = Color.FromArgb(0, 64, 128)
             Size = New Size(1008, 88)
+            ' 名称 0 はタイトル、1～11 は下の行に順に並べる（項目名と値の組は詰めて）
+            Dim flp As New FlowLayoutPanel With {.Location = New Point(10, 52), .Size = New Size(990, 28), .WrapContents = False}
             For i As Integer = 0 To 11
                 mlblName(i) = New Label With {.AutoSize = True, .ForeColor = Color.White}
                 If i = 0 Then
                     mlblName(i).Font = New Font(Font.FontFamily, 16, FontStyle.Bold)
-                    mlblName(i).Location = New Point(10, 8)
+                    mlblName(i).Location = New Point(10, 10)
+                    Controls.Add(mlblName(i))
                 Else
-                    mlblName(i).Location = New Point(10 + ((i - 1) Mod 6) * 160, 44 + ((i - 1) \ 6) * 20)
+                    mlblName(i).Font = New Font(Font.FontFamily, 10)
+                    mlblName(i).Margin = New Padding(If(i = 4 OrElse i = 6 OrElse i = 8, 0, 16), 3, 0, 0)
+                    flp.Controls.Add(mlblName(i))
                 End If
-                Controls.Add(mlblName(i))
             Next
+            Controls.Add(flp)
         End Sub
 
         Public Sub mcntHP_Init()
