@@ -2370,6 +2370,9 @@ Public Class mFrmMT5141
                     End If
                 End If
             End If
+            If gudt項目Data(19).mintFlag = 10 Or gudt項目Data(19).mintFlag = 11 Then
+                Call sub季節_範囲_To_集計()
+            End If
 
         End With
     End Sub
