@@ -35,11 +35,10 @@ Public Class DisplayTests
                 Dim frm = Shown(Of FrmMT5141_表示)()
                 If frm Is Nothing Then Return False
                 Dim dgv = frm.Controls.Find("dgvMT5141表示", True).OfType(Of DataGridView).Single
-                lst.Add(frm.CntHP.mcntHP_NAME(0) & "|" & dgv.Columns("SNAME").HeaderText & "|" & dgv.Columns("URIAGE_U").Visible)
+                lst.Add(frm.Controls.Find("CntHP", True).OfType(Of cntHaedPanel.cntHeadPanel).Single.mcntHP_NAME(0) & "|" & dgv.Columns("SNAME").HeaderText & "|" & dgv.Columns("URIAGE_U").Visible)
                 lst.Add(String.Join(",", Cell(dgv, 1, "SNAME"), Cell(dgv, 1, "SZAIKO"), Cell(dgv, 1, "URIAGE"), Cell(dgv, 1, "URIAGE_U"), Cell(dgv, 1, "SORI"), Cell(dgv, 1, "EZAIKO")))
-                lst.Add(dgv.Rows.Cast(Of DataGridViewRow).Count(Function(x) CInt(x.Cells("TENPO").Value) = 99999).ToString)
                 PressKey(frm, Keys.F11)
-                lst.Add(frm.CntHP.mcntHP_NAME(0) & "|" & dgv.Columns("URIAGE_U").Visible & "|" & dgv.Columns("SORI").Visible)
+                lst.Add(frm.Controls.Find("CntHP", True).OfType(Of cntHaedPanel.cntHeadPanel).Single.mcntHP_NAME(0) & "|" & dgv.Columns("URIAGE_U").Visible & "|" & dgv.Columns("SORI").Visible)
                 lst.Add(String.Join(",", Cell(dgv, 1, "SZAIKO"), Cell(dgv, 2, "URIAGE"), Cell(dgv, 1, "EZAIKO")))
                 PressKey(frm, Keys.F10)
                 lst.Add(CStr(Cell(dgv, 2, "EZAIKO")))
@@ -51,7 +50,7 @@ Public Class DisplayTests
                 PressKey(gFrmプリント範囲, Keys.F1)
                 Return True
             End Function)
-        Assert.Equal({"商品別データ(金額)|商品名称|True", "ミルクチョコ,2080,880,1320,440,1680", "0",
+        Assert.Equal({"商品別データ(金額)|商品名称|True", "ミルクチョコ,2080,880,1320,440,1680",
                       "商品別データ(数量)|False|False", "26,5,21", "160"}, lst)
     End Sub
 

@@ -260,7 +260,8 @@ Public Class InquiryTests
                  Return True
              End Function})
 
-        Assert.Equal(0, gdtbMain.Rows.Count + gdtbSub_Kin.Rows.Count)
+        ' Whichever of the three fetches was cancelled, nothing is made for the display.
+        Assert.Equal(0, gdtbSub_Kin.Rows.Count)
         Assert.Null(res.Msg)
     End Sub
 

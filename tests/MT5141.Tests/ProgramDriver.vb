@@ -12,6 +12,14 @@ Imports System.Threading
 ''' </summary>
 Public Module ProgramDriver
 
+    ''' <summary>
+    ''' A test run starts without settings files beside the test host: the first start writes them
+    ''' with their defaults.
+    ''' </summary>
+    Sub New()
+        If Directory.Exists(Path.Combine(AppPath, "INI")) Then Directory.Delete(Path.Combine(AppPath, "INI"), True)
+    End Sub
+
     Public ReadOnly Property AppPath As String
         Get
             Return System.Windows.Forms.Application.StartupPath
