@@ -180,12 +180,12 @@ Namespace clsCommDB
         End Sub
 
         ''' <summary>
-        ''' Writes one line to the chosen file in Shift_JIS; blnAppend False starts the file anew.
+        ''' Writes one line (CR LF) to the chosen file in Shift_JIS; blnAppend False starts the file anew.
         ''' </summary>
         Public Function pfcCSV_Write_Item(ByVal strPGMID As String, ByVal blnAppend As Boolean, ByVal strData As String) As Boolean
             Try
                 Using sw As New StreamWriter(mstrCSV_Write_File_Name, blnAppend, mencShift_JIS)
-                    sw.WriteLine(strData)
+                    sw.Write(strData & vbCrLf)
                 End Using
                 Return True
             Catch ex As Exception
