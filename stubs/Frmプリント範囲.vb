@@ -607,6 +607,8 @@ Namespace Frmプリント範囲
                 Next
             End If
             RaiseEvent Frmプリント範囲_Out(intKey)
+            ' A screen the key opened may have taken the release of Shift.
+            If Not IsDisposed Then subShift_Disp((Control.ModifierKeys And Keys.Shift) = Keys.Shift)
         End Sub
 
         Private Sub CntFP_cntFkey_Down(ByVal e As Integer) Handles CntFP.cntFkey_Down
