@@ -158,6 +158,69 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub F7OnBothScreensAfterMarchInquiryWritesTheirReports()
+        Dim strOut As String = Path.Combine(Path.GetTempPath, "mt5141_out.PDF"), strOutT As String = Path.Combine(Path.GetTempPath, "mt5141_outT.PDF")
+        File.Delete(strOut) : File.Delete(strOutT)
+        Dim strToday As String = Nothing
+        RunProgram(
+            DisplayTests.InquireMarch(),
+            Function()
+                Dim frm = Shown(Of FrmMT5141_表示)()
+                If frm Is Nothing Then Return False
+                strToday = Format(gobjCommDB.mintSYSDATE, "0000/00/00")
+                gobjCommDB.mfncCSV_Dialog = Function(dlg)
+                                                dlg.FileName = strOut
+                                                Return DialogResult.OK
+                                            End Function
+                PressKey(frm, Keys.F7)
+                Return True
+            End Function,
+            Function()
+                Dim frm = Shown(Of FrmMT5141_表示)()
+                If frm Is Nothing OrElse Shown(Of mFrmRptPrint)() IsNot Nothing Then Return False
+                PressKey(frm, Keys.F12)
+                Return True
+            End Function,
+            Function()
+                Dim frm = Shown(Of FrmMT5141_店舗別)()
+                If frm Is Nothing Then Return False
+                gobjCommDB.mfncCSV_Dialog = Function(dlg)
+                                                dlg.FileName = strOutT
+                                                Return DialogResult.OK
+                                            End Function
+                PressKey(frm, Keys.F7)
+                Return True
+            End Function,
+            Function()
+                Dim frm = Shown(Of FrmMT5141_店舗別)()
+                If frm Is Nothing OrElse Shown(Of mFrmRptPrint)() IsNot Nothing Then Return False
+                PressKey(frm, Keys.F1)
+                Return True
+            End Function,
+            Function()
+                Dim frm = Shown(Of FrmMT5141_表示)()
+                If frm Is Nothing OrElse Shown(Of FrmMT5141_店舗別)() IsNot Nothing Then Return False
+                PressKey(frm, Keys.F1)
+                Return True
+            End Function,
+            Function()
+                If Shown(Of FrmMT5141_表示)() IsNot Nothing Then Return False
+                PressKey(gFrmプリント範囲, Keys.F1)
+                Return True
+            End Function)
+
+        Dim lst As List(Of String) = File.ReadAllLines(strOut).Select(AddressOf Squeeze).ToList
+        Assert.Contains("基準日付: 2026/03/15 ～ " & strToday & " 商品: 1 ～ 9999999999999 表示順序 店舗", lst)
+        Dim intAt As Integer = lst.IndexOf("1 本店 4901000000011 110001 ミルクチョコ 1 10 菓子 100 東京食品卸 1000 甘味製菓")
+        Assert.Equal("150 120 80 2,080 800 880 1,320 440 -240 0 -80 1,680", lst(intAt + 1))
+        lst = File.ReadAllLines(strOutT).Select(AddressOf Squeeze).ToList
+        Assert.Equal({"対象日付: 2026/03/01 ～ 2026/03/31", "4901000000011 110001 ミルクチョコ"}, lst.GetRange(3, 2))
+        Assert.Equal({"1 本店 2,080 800 880 -240 0 -80 1,680", "2 駅前店 480 0 400 240 -160 0 160",
+                      "3 郊外店 640 0 160 0 0 0 480", "99999 全店合計 3,200 800 1,440 0 -160 -80 2,320"}, lst.Skip(lst.Count - 4))
+        File.Delete(strOut) : File.Delete(strOutT)
+    End Sub
+
+    <Fact>
     Public Sub QuantityReportPrintedAtOnceOnCommonPrinterHidesSalesPriceAndProfit()
         Dim swOut As New StringWriter
         Dim twOld As TextWriter = Console.Out
