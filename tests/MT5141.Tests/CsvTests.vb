@@ -31,14 +31,6 @@ Public Class CsvTests
         Return True
     End Function
 
-    Private Shared Function EndProgram() As Func(Of Boolean)
-        Return Function()
-                   If Shown(Of FrmMT5141_表示)() IsNot Nothing Then Return False
-                   PressKey(gFrmプリント範囲, Keys.F1)
-                   Return True
-               End Function
-    End Function
-
     <Fact>
     Public Sub DisplayWritesShownRowsInAmountAndQuantity()
         If Directory.Exists(mstrDir) Then Directory.Delete(mstrDir, True)
@@ -59,7 +51,7 @@ Public Class CsvTests
                 PressKey(frm, Keys.F8)
                 Return BackToRange(frm)
             End Function,
-            EndProgram())
+            DisplayTests.EndProgram())
 
         Assert.Equal("ＣＳＶファイルを出力しました。", strMsg)
         Assert.Equal(mstrDir, gstrIniCSV_WRITE_PATHLast)
@@ -98,12 +90,8 @@ Public Class CsvTests
                 PressKey(frm, Keys.F8)
                 Return BackToRange(frm)
             End Function,
-            Function()
-                Dim frm = Shown(Of FrmMT5141_表示)()
-                If frm Is Nothing OrElse Shown(Of FrmMT5141_店舗別)() IsNot Nothing Then Return False
-                Return BackToRange(frm)
-            End Function,
-            EndProgram())
+            DisplayTests.CloseDisplay(),
+            DisplayTests.EndProgram())
 
         Assert.Equal({"商品別データ問合せ_店舗別(MT5141)（数量） ", "",
                       "商品,ＥＯＳ,商品名称,店舗,店舗名称,初期在庫,仕入,売上,移動,振替,ロス,現在庫,",
@@ -140,7 +128,7 @@ Public Class CsvTests
                 lst.Add(Footer(frmDisp))
                 Return BackToRange(frmDisp)
             End Function,
-            EndProgram())
+            DisplayTests.EndProgram())
 
         Assert.Equal({"キャンセルされました。", strFile & " は既に存在します。上書きしますか？", "ファイルは存在します。"}, lst)
         Assert.Equal("old", File.ReadAllText(strFile))

@@ -21,6 +21,29 @@ Public Class DisplayTests
                End Function
     End Function
 
+    ''' <summary>
+    ''' A step: once the per-store screen has closed, F1 on the display.
+    ''' </summary>
+    Friend Shared Function CloseDisplay() As Func(Of Boolean)
+        Return Function()
+                   Dim frm = Shown(Of FrmMT5141_表示)()
+                   If frm Is Nothing OrElse Shown(Of FrmMT5141_店舗別)() IsNot Nothing Then Return False
+                   PressKey(frm, Keys.F1)
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>
+    ''' The last step: once the display has closed, F1 on the range screen ends the program.
+    ''' </summary>
+    Friend Shared Function EndProgram() As Func(Of Boolean)
+        Return Function()
+                   If Shown(Of FrmMT5141_表示)() IsNot Nothing Then Return False
+                   PressKey(gFrmプリント範囲, Keys.F1)
+                   Return True
+               End Function
+    End Function
+
     Private Shared Function Cell(ByVal dgv As DataGridView, ByVal intTenpo As Integer, ByVal strColumn As String) As Object
         Dim r = dgv.Rows.Cast(Of DataGridViewRow).Single(Function(x) CInt(x.Cells("TENPO").Value) = intTenpo AndAlso CLng(x.Cells("SYOHN").Value) = P1)
         Return r.Cells(strColumn).Value
@@ -45,11 +68,7 @@ Public Class DisplayTests
                 PressKey(frm, Keys.F1)
                 Return True
             End Function,
-            Function()
-                If Shown(Of FrmMT5141_表示)() IsNot Nothing Then Return False
-                PressKey(gFrmプリント範囲, Keys.F1)
-                Return True
-            End Function)
+            EndProgram())
         Assert.Equal({"商品別データ(金額)|商品名称|True", "ミルクチョコ,2080,880,1320,440,1680",
                       "商品別データ(数量)|False|False", "26,5,21", "160"}, lst)
     End Sub
@@ -79,17 +98,8 @@ Public Class DisplayTests
                 PressKey(frm, Keys.F1)
                 Return True
             End Function,
-            Function()
-                Dim frm = Shown(Of FrmMT5141_表示)()
-                If frm Is Nothing OrElse Shown(Of FrmMT5141_店舗別)() IsNot Nothing Then Return False
-                PressKey(frm, Keys.F1)
-                Return True
-            End Function,
-            Function()
-                If Shown(Of FrmMT5141_表示)() IsNot Nothing Then Return False
-                PressKey(gFrmプリント範囲, Keys.F1)
-                Return True
-            End Function)
+            CloseDisplay(),
+            EndProgram())
         Assert.Equal({"2026/03/01,2026/03/31,4901000000011,110001,ミルクチョコ",
                       "食品,菓子,東京食品卸,甘味製菓,150,120,80",
                       "1,本店,26,21", "2,駅前店,6,2", "3,郊外店,8,6", "99999,全店合計,40,29"}, lst)

@@ -197,17 +197,8 @@ Public Class ReportTests
                 PressKey(frm, Keys.F1)
                 Return True
             End Function,
-            Function()
-                Dim frm = Shown(Of FrmMT5141_表示)()
-                If frm Is Nothing OrElse Shown(Of FrmMT5141_店舗別)() IsNot Nothing Then Return False
-                PressKey(frm, Keys.F1)
-                Return True
-            End Function,
-            Function()
-                If Shown(Of FrmMT5141_表示)() IsNot Nothing Then Return False
-                PressKey(gFrmプリント範囲, Keys.F1)
-                Return True
-            End Function)
+            DisplayTests.CloseDisplay(),
+            DisplayTests.EndProgram())
 
         Dim lst As List(Of String) = File.ReadAllLines(strOut).Select(AddressOf Squeeze).ToList
         Assert.Contains("基準日付: 2026/03/15 ～ " & strToday & " 商品: 1 ～ 9999999999999 表示順序 店舗", lst)
