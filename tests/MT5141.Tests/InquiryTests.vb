@@ -226,15 +226,21 @@ Public Class InquiryTests
 
     <Fact>
     Public Sub MonthEndStockIsNextMonthOpeningStock()
-        Dim resMar As New Result, resApr As New Result
-        Run(Inquiry("2026/03/15", 3, resMar), Inquiry("2026/04/15", 3, resApr))
+        ' January to April: the opening balances lie before the fiscal year, so none is lost
+        Dim res() As Result = {New Result, New Result, New Result, New Result}
+        Run(Inquiry("2026/01/15", 3, res(0)), Inquiry("2026/02/15", 3, res(1)), Inquiry("2026/03/15", 3, res(2)), Inquiry("2026/04/15", 3, res(3)))
 
-        Assert.Equal(Order(resMar.Suu), Order(resApr.Suu))
-        For Each dtb In {resMar.Suu, resMar.Kin}
-            Dim dtbApr As DataTable = If(dtb Is resMar.Suu, resApr.Suu, resApr.Kin)
-            For Each r As DataRow In dtb.Rows
-                Assert.Equal(r("TENPO") & "/" & r("SYOHN") & " " & CDec(r("EZAIKO")),
-                             r("TENPO") & "/" & r("SYOHN") & " " & CDec(Row(dtbApr, r("TENPO"), r("SYOHN"))("SZAIKO")))
+        For i As Integer = 0 To 2
+            For Each dtb In {res(i).Suu, res(i).Kin}
+                Dim dtbNext As DataTable = If(dtb Is res(i).Suu, res(i + 1).Suu, res(i + 1).Kin)
+                For Each r As DataRow In dtb.Rows
+                    Assert.Equal(r("TENPO") & "/" & r("SYOHN") & " " & CDec(r("EZAIKO")),
+                                 r("TENPO") & "/" & r("SYOHN") & " " & CDec(Row(dtbNext, r("TENPO"), r("SYOHN"))("SZAIKO")))
+                Next
+                ' a row that first comes in the next month (2:42 in March) opens at 0
+                For Each r As DataRow In dtbNext.Rows
+                    If dtb.Rows.Find(New Object() {r("TENPO"), r("SYOHN")}) Is Nothing Then Assert.Equal(r("TENPO") & "/" & r("SYOHN") & " 0", r("TENPO") & "/" & r("SYOHN") & " " & CDec(r("SZAIKO")))
+                Next
             Next
         Next
     End Sub
@@ -242,7 +248,7 @@ Public Class InquiryTests
     <Fact>
     Public Sub DayWithoutDataGivesMessage15()
         Dim res As New Result
-        Run(Inquiry("2025/06/01", 1, res))
+        Run(Inquiry("2025/03/30", 1, res))
 
         Assert.Equal("該当するデータがありません。", res.Msg)
         Assert.Null(res.Kin)
