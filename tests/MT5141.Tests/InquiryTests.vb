@@ -230,16 +230,16 @@ Public Class InquiryTests
         Dim res() As Result = {New Result, New Result, New Result, New Result}
         Run(Inquiry("2026/01/15", 3, res(0)), Inquiry("2026/02/15", 3, res(1)), Inquiry("2026/03/15", 3, res(2)), Inquiry("2026/04/15", 3, res(3)))
 
+        Dim fncKey = Function(r As DataRow) r("TENPO") & "/" & r("SYOHN") & " "
         For i As Integer = 0 To 2
             For Each dtb In {res(i).Suu, res(i).Kin}
                 Dim dtbNext As DataTable = If(dtb Is res(i).Suu, res(i + 1).Suu, res(i + 1).Kin)
                 For Each r As DataRow In dtb.Rows
-                    Assert.Equal(r("TENPO") & "/" & r("SYOHN") & " " & CDec(r("EZAIKO")),
-                                 r("TENPO") & "/" & r("SYOHN") & " " & CDec(Row(dtbNext, r("TENPO"), r("SYOHN"))("SZAIKO")))
+                    Assert.Equal(fncKey(r) & CDec(r("EZAIKO")), fncKey(r) & CDec(Row(dtbNext, r("TENPO"), r("SYOHN"))("SZAIKO")))
                 Next
                 ' a row that first comes in the next month (2:42 in March) opens at 0
                 For Each r As DataRow In dtbNext.Rows
-                    If dtb.Rows.Find(New Object() {r("TENPO"), r("SYOHN")}) Is Nothing Then Assert.Equal(r("TENPO") & "/" & r("SYOHN") & " 0", r("TENPO") & "/" & r("SYOHN") & " " & CDec(r("SZAIKO")))
+                    If dtb.Rows.Find(New Object() {r("TENPO"), r("SYOHN")}) Is Nothing Then Assert.Equal(fncKey(r) & "0", fncKey(r) & CDec(r("SZAIKO")))
                 Next
             Next
         Next
