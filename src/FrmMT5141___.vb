@@ -198,6 +198,7 @@ Public Class FrmMT5141_表示
 
                 gintPrintType = 1
                 FRMプリント出力.ShowDialog()
+                FRMプリント出力.Dispose()
                 FRMプリント出力 = Nothing
 
             Case C_F即印刷   '即印字
@@ -206,6 +207,7 @@ Public Class FrmMT5141_表示
 
                 gintPrintType = 2
                 FRMプリント出力.ShowDialog()
+                FRMプリント出力.Dispose()
                 FRMプリント出力 = Nothing
 
             Case C_FＰＤＦ   'ＰＤＦ
@@ -220,6 +222,7 @@ Public Class FrmMT5141_表示
                     'ＰＤＦ出力処理
                     gintPrintType = 3
                     FRMプリント出力.ShowDialog()
+                    FRMプリント出力.Dispose()
                     FRMプリント出力 = Nothing
                 End If
             ' Literal 8 is F8; no constant is defined for it.
@@ -710,7 +713,7 @@ Public Class FrmMT5141_表示
                 If CInt(dataRow("TENPO")) = 99999 Then
                     stxSheetData = stxSheetData & ("店舗合計") & ","
                 Else
-                    stxSheetData = stxSheetData & (gFnc店舗名称取得(CInt(dataRow("TENPO")))) & ","
+                    stxSheetData = stxSheetData & gFncCSV項目(gFnc店舗名称取得(CInt(dataRow("TENPO")))) & ","
                 End If
 
                 'ＥＯＳコード
@@ -718,20 +721,20 @@ Public Class FrmMT5141_表示
                 ' SYOHN is written before EOSCD here, the reverse of the grid column order, so
                 ' header set 1 must list them in this order.
                 stxSheetData = stxSheetData & (Format(CLng(dataRow("EOSCD")), "#0")) & ","
-                stxSheetData = stxSheetData & (CStr(dataRow("NAME"))) & ","
+                stxSheetData = stxSheetData & gFncCSV項目(CStr(dataRow("NAME"))) & ","
 
                 stxSheetData = stxSheetData & (Format(CInt(dataRow("BUNRI")), "#0")) & ","
                 stxSheetData = stxSheetData & (Format(CInt(dataRow("BUMON")), "#0")) & ","
                 ' A name column follows each of BUMON, SIIRE and MAKER, while BUNRI is written as
                 ' a code only.
-                stxSheetData = stxSheetData & (gFnc部門名称取得(CInt(dataRow("BUMON")))) & ","
+                stxSheetData = stxSheetData & gFncCSV項目(gFnc部門名称取得(CInt(dataRow("BUMON")))) & ","
 
 
                 stxSheetData = stxSheetData & (Format(CInt(dataRow("SIIRE")), "#0")) & ","
-                stxSheetData = stxSheetData & (gFnc仕入名称取得(CInt(dataRow("SIIRE")))) & ","
+                stxSheetData = stxSheetData & gFncCSV項目(gFnc仕入名称取得(CInt(dataRow("SIIRE")))) & ","
 
                 stxSheetData = stxSheetData & (Format(CInt(dataRow("MAKER")), "#0")) & ","
-                stxSheetData = stxSheetData & (gFncメーカー名称取得(CInt(dataRow("MAKER")))) & ","
+                stxSheetData = stxSheetData & gFncCSV項目(gFncメーカー名称取得(CInt(dataRow("MAKER")))) & ","
 
                 ' "#0" drops thousands separators and any fraction, so 12345.4 is written as
                 ' 12345. A separator would add a field in this comma-separated line.
@@ -830,7 +833,7 @@ Public Class FrmMT5141_表示
             Case 1
 
                 'キャンセルされました。
-                If gobjCommDB.FncGET_MSG(22, 22) Then
+                If gobjCommDB.FncGET_MSG(21, 21) Then
                     Me.CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1
                 End If
                 Call Me.CntFP.cntsubFP_Disp(5)
@@ -838,7 +841,7 @@ Public Class FrmMT5141_表示
             Case 2
 
                 'ファイルは存在します
-                If gobjCommDB.FncGET_MSG(23, 23) Then
+                If gobjCommDB.FncGET_MSG(22, 22) Then
                     Me.CntFP.mcntFPstrMsg = gobjCommDB.mstrMsg_1
                 End If
                 Call Me.CntFP.cntsubFP_Disp(5)

@@ -205,6 +205,7 @@ Public Class FrmMT5141_店舗別
             Case C_F印刷
                 gintPrintType = 11
                 frmRptPrint.ShowDialog()
+                frmRptPrint.Dispose()
                 frmRptPrint = Nothing
 
             Case C_F即印刷
@@ -213,6 +214,7 @@ Public Class FrmMT5141_店舗別
                 ' before ShowDialog.
                 gintPrintType = C_F実行
                 frmRptPrint.ShowDialog()
+                frmRptPrint.Dispose()
                 frmRptPrint = Nothing
                 '-------------------------------------------------------------
             Case C_FＰＤＦ
@@ -226,6 +228,7 @@ Public Class FrmMT5141_店舗別
                     ' Reached only when a PDF file name was chosen. Cancel, a declined overwrite
                     ' and errors show a message in the function key panel and open nothing.
                     frmRptPrint.ShowDialog()
+                    frmRptPrint.Dispose()
                     frmRptPrint = Nothing
                 End If
 
@@ -535,14 +538,14 @@ Public Class FrmMT5141_店舗別
             With gFrm店舗別表示
                 strOutLine = strOutLine & .lblSyohnCD.Text & ","                      '商品コード
                 strOutLine = strOutLine & .lblEosCD.Text & ","                       'EOSコード
-                strOutLine = strOutLine & .lblSyohnNm.Text & ","                     '商品名
+                strOutLine = strOutLine & gFncCSV項目(.lblSyohnNm.Text) & ","        '商品名
             End With
 
             ' "#0" writes no digit grouping, so 1234567 stays 1234567 rather than the grid's
             ' 1,234,567, which would split a field. Each of these columns must hold a value: CInt
             ' and CDec raise on DBNull, while the grid shows such cells as 0.
             strOutLine = strOutLine & Format(CInt(drInsSec("TENPO")), "#0") & ","                          '店舗
-            strOutLine = strOutLine & CStr(drInsSec("NAME")) & ","                                         '店舗名
+            strOutLine = strOutLine & gFncCSV項目(CStr(drInsSec("NAME"))) & ","                            '店舗名
             strOutLine = strOutLine & Format(CDec(drInsSec("SZAIKO")), "#0") & ","                         '開始在庫
             strOutLine = strOutLine & Format(CDec(drInsSec("SIIRE")), "#0") & ","                          '仕入
             strOutLine = strOutLine & Format(CDec(drInsSec("URIAGE")), "#0") & ","                         '売上
@@ -612,7 +615,7 @@ Public Class FrmMT5141_店舗別
             Case 1
                 '情報メッセージ
                 With gobjCommDB
-                    If .FncGET_MSG(22, 22) = True Then
+                    If .FncGET_MSG(21, 21) = True Then
                         CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With
@@ -622,7 +625,7 @@ Public Class FrmMT5141_店舗別
             Case 2
                 '上書きメッセージ
                 With gobjCommDB
-                    If .FncGET_MSG(23, 23) = True Then
+                    If .FncGET_MSG(22, 22) = True Then
                         CntFP.mcntFPstrMsg = .mstrMsg_1
                     End If
                 End With

@@ -180,4 +180,12 @@ Public Module ModMT5141_Main
     End Function
 #End Region
 
+    ''' <summary>
+    ''' A name as one CSV field: quoted, its quotes doubled, when it holds a comma or a quote.
+    ''' </summary>
+    Public Function gFncCSV項目(ByVal strItem As String) As String
+        If strItem.IndexOfAny({","c, """"c}) < 0 Then Return strItem
+        Return """" & Replace(strItem, """", """""") & """"
+    End Function
+
 End Module

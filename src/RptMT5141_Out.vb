@@ -286,8 +286,6 @@ Public Class RptMT5141_Out
         'ヘッダー設定
         Call sub検索条件設定処理()
 
-        gFrm問合せ表示.CntFP.mcntFPintPbar(0) = mintDitailMax
-
         ' The unbound fields are declared here, before the title and the per-run values below, and
         ' before FetchData fills the row fields.
         Fields.Add("PGMID")    'プログラムID
@@ -348,6 +346,7 @@ Public Class RptMT5141_Out
             Me.lblURIAGE_U.Visible = False
             Me.lblSORI.Visible = False
         End If
+        gFrm問合せ表示.CntFP.mcntFPintPbar(0) = mintDitailMax
 
         ' These values are set once here and do not change between records.
         Fields("PGMID").Value = gstrPGMID     'プログラムID

@@ -2051,6 +2051,7 @@ Public Class mFrmMT5141
                 Case 17
                     Dim frm設定 As New FrmMT5141_設定
                     frm設定.ShowDialog()
+                    frm設定.Dispose()
                     frm設定 = Nothing
                     .CntFP.cntsubFP_Disp(1)
 
