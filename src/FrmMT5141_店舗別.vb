@@ -106,11 +106,11 @@ Public Class FrmMT5141_店舗別
         '----------
         'Ｆ1
         '----------
-        CntFP.mcntFPintF_FUNC(1) = True
-        CntFP.mcntFPstrL_NAME(1) = "F1"
-        CntFP.mcntFPstrB_NAME(1) = "戻る"
-        CntFP.mcntFPcolBColor(1) = Color.LightCoral
-        CntFP.mcntFPcolFColor(1) = Color.Black
+        CntFP.mcntFPintF_FUNC(C_F終了) = True
+        CntFP.mcntFPstrL_NAME(C_F終了) = "F1"
+        CntFP.mcntFPstrB_NAME(C_F終了) = "戻る"
+        CntFP.mcntFPcolBColor(C_F終了) = Color.LightCoral
+        CntFP.mcntFPcolFColor(C_F終了) = Color.Black
 
         '----------
         'Ｆ5
@@ -209,10 +209,10 @@ Public Class FrmMT5141_店舗別
                 frmRptPrint = Nothing
 
             Case C_F即印刷
-                ' The print type here is 12, taken from C_F実行. F5 uses 11 and the PDF path 13, and
+                ' The print type here is 12. F5 uses 11 and the PDF path 13, and
                 ' the same mFrmRptPrint dialog opens in each case, so gintPrintType must be set
                 ' before ShowDialog.
-                gintPrintType = C_F実行
+                gintPrintType = 12
                 frmRptPrint.ShowDialog()
                 frmRptPrint.Dispose()
                 frmRptPrint = Nothing
@@ -244,7 +244,7 @@ Public Class FrmMT5141_店舗別
     '-------------------------------------------------------------------------------
     Private Sub sub処理開始()
 
-        Dim intColumns As Integer
+        Dim intIndex As Integer
 
         ' Replaces the title set from gstrTitleName in Shown. Type 1 is shown as cost, any other
         ' value as quantity.
@@ -257,17 +257,17 @@ Public Class FrmMT5141_店舗別
 
         '変換名セット
         '0:店舗別グリッドビュー項目名
-        intColumns = 3
+        intIndex = 3
 
-        dgvMT5141店舗.Columns("TENPO").HeaderText = gudt帳票ヘッダー項目Data(intColumns).mstrHeaderNm11
-        dgvMT5141店舗.Columns("TNAME").HeaderText = gudt帳票ヘッダー項目Data(intColumns).mstrHeaderNm12
-        dgvMT5141店舗.Columns("SZAIKO").HeaderText = gudt帳票ヘッダー項目Data(intColumns).mstrHeaderNm13
-        dgvMT5141店舗.Columns("SIIRE").HeaderText = gudt帳票ヘッダー項目Data(intColumns).mstrHeaderNm14
-        dgvMT5141店舗.Columns("URIAGE").HeaderText = gudt帳票ヘッダー項目Data(intColumns).mstrHeaderNm15
-        dgvMT5141店舗.Columns("IDO").HeaderText = gudt帳票ヘッダー項目Data(intColumns).mstrHeaderNm16
-        dgvMT5141店舗.Columns("FURI").HeaderText = gudt帳票ヘッダー項目Data(intColumns).mstrHeaderNm17
-        dgvMT5141店舗.Columns("ROSU").HeaderText = gudt帳票ヘッダー項目Data(intColumns).mstrHeaderNm18
-        dgvMT5141店舗.Columns("EZAIKO").HeaderText = gudt帳票ヘッダー項目Data(intColumns).mstrHeaderNm19
+        dgvMT5141店舗.Columns("TENPO").HeaderText = gudt帳票ヘッダー項目Data(intIndex).mstrHeaderNm11
+        dgvMT5141店舗.Columns("TNAME").HeaderText = gudt帳票ヘッダー項目Data(intIndex).mstrHeaderNm12
+        dgvMT5141店舗.Columns("SZAIKO").HeaderText = gudt帳票ヘッダー項目Data(intIndex).mstrHeaderNm13
+        dgvMT5141店舗.Columns("SIIRE").HeaderText = gudt帳票ヘッダー項目Data(intIndex).mstrHeaderNm14
+        dgvMT5141店舗.Columns("URIAGE").HeaderText = gudt帳票ヘッダー項目Data(intIndex).mstrHeaderNm15
+        dgvMT5141店舗.Columns("IDO").HeaderText = gudt帳票ヘッダー項目Data(intIndex).mstrHeaderNm16
+        dgvMT5141店舗.Columns("FURI").HeaderText = gudt帳票ヘッダー項目Data(intIndex).mstrHeaderNm17
+        dgvMT5141店舗.Columns("ROSU").HeaderText = gudt帳票ヘッダー項目Data(intIndex).mstrHeaderNm18
+        dgvMT5141店舗.Columns("EZAIKO").HeaderText = gudt帳票ヘッダー項目Data(intIndex).mstrHeaderNm19
 
         ' At 21 px per row under a 25 px header, 18 rows fill 403 of the grid's 408 px. A 19th row
         ' needs 424 px, so the grid gets 18 px more width to hold the vertical scroll bar that
@@ -511,8 +511,6 @@ Public Class FrmMT5141_店舗別
         Dim strOutLine As String
         Dim drInsSec As DataRow
 
-        Dim objプリント範囲 As Frmプリント範囲.mFrmプリント範囲 = gFrmプリント範囲
-
         intCnt = 0
         intMAX = gdtbTenpo_kin.Rows.Count                   'mDt データセットの格納
 
@@ -567,7 +565,6 @@ Public Class FrmMT5141_店舗別
                 Exit For
             End If
         Next
-        objプリント範囲 = Nothing
     End Function
     '-------------------------------------------------------------------------------
     '機能：ＰＤＦファイル書込み処理
