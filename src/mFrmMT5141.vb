@@ -269,7 +269,7 @@ Public Class mFrmMT5141
     ''' This form is only a host. The range form is wired up and shown modally, and when it closes,
     ''' this form closes too.
     ''' </summary>
-    Private Sub FrmMT5141_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
+    Private Sub mFrmMT5141_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
         If gobjCommDB Is Nothing Then Exit Sub
         Dim i As Integer
 
@@ -434,7 +434,7 @@ Public Class mFrmMT5141
         Dim intSIIRE As Integer
         Dim lngSYOHN As Long
         Dim lngEOSCD As Long
-        Dim Rows As DataRow
+        Dim Row As DataRow
 
         With gobjEoscd
             .mintKaisya = gintIni会社
@@ -444,23 +444,23 @@ Public Class mFrmMT5141
                     For intGyo1 = 0 To .Rows.Count - 1
 
                         Dim aryCompKey(1) As Object
-                        Rows = dtb.Rows(intGyo1)
-                        intTENPO = Rows("TENPO")
+                        Row = dtb.Rows(intGyo1)
+                        intTENPO = Row("TENPO")
                         ' The source column JAN fills the SYOHN key column of gdtbEos_Sub.
-                        lngSYOHN = Rows("JAN")
-                        intSIIRE = Rows("SIIRE")
-                        lngEOSCD = Rows("EOSCD")
+                        lngSYOHN = Row("JAN")
+                        intSIIRE = Row("SIIRE")
+                        lngEOSCD = Row("EOSCD")
 
                         aryCompKey(0) = intTENPO
                         aryCompKey(1) = lngSYOHN
-                        Rows = gdtbEos_Sub.Rows.Find(aryCompKey)
-                        If Rows Is Nothing Then
-                            Rows = gdtbEos_Sub.NewRow
-                            Rows("TENPO") = intTENPO
-                            Rows("SYOHN") = lngSYOHN
-                            Rows("SIIRE") = intSIIRE
-                            Rows("EOSCD") = lngEOSCD
-                            gdtbEos_Sub.Rows.Add(Rows)
+                        Row = gdtbEos_Sub.Rows.Find(aryCompKey)
+                        If Row Is Nothing Then
+                            Row = gdtbEos_Sub.NewRow
+                            Row("TENPO") = intTENPO
+                            Row("SYOHN") = lngSYOHN
+                            Row("SIIRE") = intSIIRE
+                            Row("EOSCD") = lngEOSCD
+                            gdtbEos_Sub.Rows.Add(Row)
                         Else
                         End If
                     Next
@@ -526,7 +526,7 @@ Public Class mFrmMT5141
                                 Row_New("MAKER") = CInt(Row("TENPOJAN_COUNT"))
                                 Row_New("EOSCD") = FncEOSCD_Get(intTENPO, lngSYOHN)
                                 Row_New("NAME") = CStr(Row("TENPOJAN_NAME"))
-                                Row_New("TEIKA") = CDec(Row("TENPOJAN_DKein"))
+                                Row_New("TEIKA") = CDec(Row("TENPOJAN_DKEIN"))
                                 Row_New("DKIN") = CDec(Row("TENPOJAN_URKEI"))
                                 Row_New("UKIN") = CDec(Row("TENPOJAN_DKEI"))
                                 gdtbSyohn_Sub.Rows.Add(Row_New)
@@ -538,7 +538,7 @@ Public Class mFrmMT5141
                         ' product comes first.
                         If gblnAllTenpo = True Then
                             intTENPO = 99999
-                            aryCompKey(0) = 99999
+                            aryCompKey(0) = intTENPO
                             aryCompKey(1) = lngSYOHN
                             Row_New = gdtbSyohn_Sub.Rows.Find(aryCompKey)
                             If Row_New Is Nothing Then
