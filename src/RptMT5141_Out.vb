@@ -453,7 +453,6 @@ Public Class RptMT5141_Out
         Dim dtbTilet_New As New DataTable
         Dim intMakeIdx As Integer
         Dim dtbTitle_AfterSort As DataTable
-        Dim pintName As String = " POSY "
 
         Call subdtbTilet_New_Set(dtbTilet_New)
         intMakeIdx = -1
@@ -471,7 +470,7 @@ Public Class RptMT5141_Out
 
         ' Sorts by POSY ascending, so the header lists the conditions in each item's display
         ' position rather than in the fixed 1-to-26 order in which they were collected.
-        dvTilet.Sort = pintName
+        dvTilet.Sort = " POSY "
         Dim crItem As DataRowView
         For Each crItem In dvTilet
             dtbTitle_AfterSort.ImportRow(crItem.Row)
