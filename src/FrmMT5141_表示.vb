@@ -444,7 +444,7 @@ Public Class FrmMT5141_表示
     '''' </doc>
     Private Sub subＣＳＶ書出処理_表示()
         Dim mclsCSV As clsCommDB.mclsCommDB
-        Dim strFlieName As String
+        Dim strFileName As String
         Dim intStatus As Integer
 
 
@@ -477,7 +477,7 @@ Public Class FrmMT5141_表示
         gobjCommDB.pfcCSV_Write_Main()
 
         '戻り値
-        strFlieName = gobjCommDB.mstrCSV_Write_File_Name
+        strFileName = gobjCommDB.mstrCSV_Write_File_Name
         intStatus = gobjCommDB.mintCSV_Write_Status
         Select Case intStatus
 
