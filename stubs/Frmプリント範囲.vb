@@ -446,8 +446,7 @@ Namespace Frmプリント範囲
         ''' </summary>
         Private Sub sub項目_Lost(ByVal intNo As Integer)
             If mblnLayout OrElse IsDisposed Then Exit Sub
-            Dim blnSkip As Boolean = mblnChk_Cancel
-            If Not blnSkip Then sub項目チェック(intNo)
+            If Not mblnChk_Cancel Then sub項目チェック(intNo)
             RaiseEvent Frmプリント範囲_Lost(intNo)
             mblnChk_Cancel = False
             If intNo = 1 Then sub店舗名称_Disp()

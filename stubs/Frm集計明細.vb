@@ -356,16 +356,16 @@ Namespace Frm集計明細
         ''' The chosen codes of a free list that replaces the range of filter n, or Nothing.
         ''' </summary>
         Private Function Fnc自由選択(ByVal n As Integer) As Long()
-            Dim bln As Boolean, intMax As Integer, lngSet() As Long
+            Dim blnFree As Boolean, intMax As Integer, lngSet() As Long
             Select Case n
-                Case 3 : bln = mblnTenpoFree : intMax = mintTENPO_Free_MAX : lngSet = mudtTENPO_SET
-                Case 6 : bln = mblnBumonFree : intMax = mintBUMON_Free_MAX : lngSet = mudtBUMON_SET
-                Case 7 : bln = mblnSiireFree : intMax = mintSIIRE_Free_MAX : lngSet = mudtSIIRE_SET
-                Case 8 : bln = mblnMakerFree : intMax = mintMAKER_Free_MAX : lngSet = mudtMAKER_SET
-                Case 29 : bln = mblnKisetuFree : intMax = mintKISETU_Free_MAX : lngSet = mudtKISETU_SET
+                Case 3 : blnFree = mblnTenpoFree : intMax = mintTENPO_Free_MAX : lngSet = mudtTENPO_SET
+                Case 6 : blnFree = mblnBumonFree : intMax = mintBUMON_Free_MAX : lngSet = mudtBUMON_SET
+                Case 7 : blnFree = mblnSiireFree : intMax = mintSIIRE_Free_MAX : lngSet = mudtSIIRE_SET
+                Case 8 : blnFree = mblnMakerFree : intMax = mintMAKER_Free_MAX : lngSet = mudtMAKER_SET
+                Case 29 : blnFree = mblnKisetuFree : intMax = mintKISETU_Free_MAX : lngSet = mudtKISETU_SET
                 Case Else : Return Nothing
             End Select
-            If Not bln Then Return Nothing
+            If Not blnFree Then Return Nothing
             If lngSet Is Nothing Then Return New Long() {}
             Return lngSet.Take(intMax).ToArray
         End Function
