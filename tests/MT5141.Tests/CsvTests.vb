@@ -26,7 +26,7 @@ Public Class CsvTests
         Return File.ReadAllText(strFile, SJIS).Split({vbCrLf}, StringSplitOptions.None)
     End Function
 
-    Private Shared Function BackToRange(ByVal frm As Form) As Boolean
+    Private Shared Function CloseWithF1(ByVal frm As Form) As Boolean
         PressKey(frm, Keys.F1)
         Return True
     End Function
@@ -49,7 +49,7 @@ Public Class CsvTests
                 PressKey(frm, Keys.F11)
                 SaveAs(strSuu)
                 PressKey(frm, Keys.F8)
-                Return BackToRange(frm)
+                Return CloseWithF1(frm)
             End Function,
             DisplayTests.EndProgram())
 
@@ -88,7 +88,7 @@ Public Class CsvTests
                 If frm Is Nothing Then Return False
                 SaveAs(strFile)
                 PressKey(frm, Keys.F8)
-                Return BackToRange(frm)
+                Return CloseWithF1(frm)
             End Function,
             DisplayTests.CloseDisplay(),
             DisplayTests.EndProgram())
@@ -126,7 +126,7 @@ Public Class CsvTests
             Function()
                 If System.Windows.Forms.Application.OpenForms.Cast(Of Form).Any(Function(f) f.Visible AndAlso f.GetType.Name = "MessageBoxForm") Then Return False
                 lst.Add(Footer(frmDisp))
-                Return BackToRange(frmDisp)
+                Return CloseWithF1(frmDisp)
             End Function,
             DisplayTests.EndProgram())
 
